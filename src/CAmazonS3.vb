@@ -60,17 +60,16 @@ Public Class CAmazonS3
 
     ' Large files take a long time to get on to S3.
     ' Set the timeout so that files up to a couple of gigabytes work.
-    request.Timeout = 3600000 ' one hour, in milliseconds
+    request.Timeout = TimeSpan.FromHours(1)
 
     ' Add metadata so that I know who uploaded the file,
     ' from which computer, and when (so that I can resolve
     ' versioning conflicts).
-    Dim m As New Specialized.NameValueCollection(3)
+    Dim m As MetadataCollection = request.Metadata
     m.Add("MACHINENAME", My.Computer.Name)
     m.Add("USERNAME", Environment.UserName)
     ' The write time is local time, turned to text in the current culture's date format.
     m.Add("LASTMODIFIED", CStr(File.GetLastWriteTime(filePath)))
-    request.WithMetaData(m)
     Dim response As PutObjectResponse = client.PutObject(request)
 
     Return response.ETag

@@ -205,7 +205,7 @@ Partial Class Form1
         '
         'ctrlBucket
         '
-        Me.ctrlBucket.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.ctrlBucket.Dock = System.Windows.Forms.DockStyle.Top
         Me.ctrlBucket.Label = "Bucket Name"
         Me.ctrlBucket.LabelWidth = 100
         Me.ctrlBucket.Location = New System.Drawing.Point(3, 111)
