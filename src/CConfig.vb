@@ -5,47 +5,13 @@ Namespace FileSync
 ''' </summary>
 Public Class CConfig
 
-  Public Shared ReadOnly Property AwsKeyId() As String
-    Get
-      Return Value("AwsKeyId")
-    End Get
-  End Property
-
-  Public Shared ReadOnly Property AwsKeySecret() As String
-    Get
-      Return Value("AwsKeySecret")
-    End Get
-  End Property
-
-  Public Shared ReadOnly Property AwsBucketName() As String
-    Get
-      Return Value("AwsBucketName")
-    End Get
-  End Property
-
-  Public Shared ReadOnly Property LocalFolder() As String
-    Get
-      Return Value("LocalFolder")
-    End Get
-  End Property
-
-  Public Shared ReadOnly Property RemoteFolder() As String
-    Get
-      Return Value("RemoteFolder")
-    End Get
-  End Property
-
-  Public Shared ReadOnly Property TwoWay() As String
-    Get
-      Return Value("TwoWay")
-    End Get
-  End Property
-
-  Public Shared ReadOnly Property TwoWayValue() As Boolean
-    Get
-      Return CBool(TwoWay)
-    End Get
-  End Property
+  Public Shared ReadOnly AwsKeyId As String = Value("AwsKeyId")
+  Public Shared ReadOnly AwsKeySecret As String = Value("AwsKeySecret")
+  Public Shared ReadOnly AwsBucketName As String = Value("AwsBucketName")
+  Public Shared ReadOnly LocalFolder As String = Value("LocalFolder")
+  Public Shared ReadOnly RemoteFolder As String = Value("RemoteFolder")
+  Public Shared ReadOnly TwoWay As String = Value("TwoWay")
+  Public Shared ReadOnly TwoWayValue As Boolean = (TwoWay.Length > 0) AndAlso CBool(TwoWay)
 
   Private Shared Function Value(ByVal key As String) As String
     Dim text As String = ConfigurationManager.AppSettings(key)
