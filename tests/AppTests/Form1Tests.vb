@@ -1,5 +1,3 @@
-Imports Amazon.S3
-
 Namespace FileSync
 ''' <summary>Form1 as a user drives it, under Xvfb and against the S3 stand-in that stubs/run starts.</summary>
 Public Class Form1Tests
@@ -69,9 +67,11 @@ Public Class Form1Tests
             form.radAmazon.Checked = True
             Assert.True(form.ctrlBucket.Visible AndAlso form.ctrlAwsKey.Visible AndAlso Not form.ctrlFolderRemote.Visible)
             Assert.Equal(Form1.Height2, form.Height)
+            Assert.InRange(form.ListBox1.Top, 0, form.ClientSize.Height - 1)
             form.radFolder.Checked = True
             Assert.True(form.ctrlFolderRemote.Visible AndAlso Not form.ctrlAwsSecret.Visible)
             Assert.Equal(Form1.Height1, form.Height)
+            Assert.InRange(form.ListBox1.Top, 0, form.ClientSize.Height - 1)
         End Using
     End Sub
 

@@ -1,5 +1,3 @@
-Imports Amazon.S3
-
 Namespace FileSync
 Public Class SyncTests
 
