@@ -52,10 +52,10 @@ namespace FileSync
 					try {
 						FileInfo fRemoteInfo = new FileInfo (path2);
 						// A newer copy in any source overwrites the local file, and later sources
-						// are compared against the original local time, so with several newer
-						// copies the last one listed wins.
+						// are compared against the copied file's time, so the newest copy wins.
 						if (fRemoteInfo.LastWriteTime > fLocalInfo.LastWriteTime) {
 							File.Copy (path2, localfile, true);
+							fLocalInfo.Refresh ();
 							Console.WriteLine ( "複製 " + path2);
 						}
 					} 
@@ -84,7 +84,8 @@ namespace FileSync
 				}
 				return srcDirs;
 			}
-			catch {
+			catch (Exception e) {
+				Console.WriteLine (e.Message);
 				return srcDirs;
 			}
 			finally {

@@ -9,10 +9,12 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Height = Height1
 
-        ctrlFolderLocal.SelectedFolder = My.Settings.LocalFolder
-        ctrlFolderRemote.SelectedFolder = My.Settings.RemoteFolder
-        ctrlAwsKey.Value = My.Settings.AwsKeyId
-        ctrlAwsSecret.Value = My.Settings.AwsKeySecret
+        ' A configured value wins over the saved one, so the controls, which the sync and the bucket
+        ' list read, hold it from the start.
+        ctrlFolderLocal.SelectedFolder = If(CConfig.LocalFolder.Length > 0, CConfig.LocalFolder, My.Settings.LocalFolder)
+        ctrlFolderRemote.SelectedFolder = If(CConfig.RemoteFolder.Length > 0, CConfig.RemoteFolder, My.Settings.RemoteFolder)
+        ctrlAwsKey.Value = If(CConfig.AwsKeyId.Length > 0, CConfig.AwsKeyId, My.Settings.AwsKeyId)
+        ctrlAwsSecret.Value = If(CConfig.AwsKeySecret.Length > 0, CConfig.AwsKeySecret, My.Settings.AwsKeySecret)
 
         If My.Settings.UseAmazon Then radAmazon.Checked = True
         ' The designer starts rad2Way disabled, and rad2Way_CheckedChanged only saves while it is

@@ -108,23 +108,27 @@ Public Class Form1Tests
         ' A program run with a configuration file of its own: an application domain with that file.
         Dim setup As New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = Path.GetTempFileName()}
         File.WriteAllText(setup.ConfigurationFile, "<configuration><appSettings><add key='AwsKeyId' value='key'/><add key='AwsKeySecret' value='secret'/>" &
-                          "<add key='AwsBucketName' value='preset'/><add key='TwoWay' value='true'/></appSettings></configuration>")
+                          "<add key='AwsBucketName' value='preset'/><add key='TwoWay' value='true'/><add key='LocalFolder' value='/config/local'/><add key='RemoteFolder' value='/config/remote'/></appSettings></configuration>")
         Dim domain As AppDomain = AppDomain.CreateDomain("configured", Nothing, setup)
         Try
             domain.DoCallBack(AddressOf ShowConfigured)
-            Assert.Equal("key locked hidden, bucket preset locked, amazon two-way locked, secret saved", domain.GetData("state"))
+            Assert.Equal("key locked hidden, bucket preset locked, folder two-way locked, secret saved, shown key /config/local /config/remote", domain.GetData("state"))
         Finally
             AppDomain.Unload(domain)
         End Try
     End Sub
 
     Private Shared Sub ShowConfigured()
+        My.MySettings.Default.AwsKeyId = "saved"
+        My.MySettings.Default.LocalFolder = "/saved"
+        My.MySettings.Default.RemoteFolder = "/saved"
         Using form As Form1 = Shown()
-            AppDomain.CurrentDomain.SetData("state", String.Format("key {0} {1}, bucket {2} {3}, {4} {5} {6}, secret {7}",
+            AppDomain.CurrentDomain.SetData("state", String.Format("key {0} {1}, bucket {2} {3}, {4} {5} {6}, secret {7}, shown {8} {9} {10}",
                 If(form.ctrlAwsKey.Enabled OrElse form.ctrlAwsSecret.Enabled, "open", "locked"), If(form.ctrlAwsKey.txtValue.PasswordChar = "*"c, "hidden", "shown"),
                 form.ctrlBucket.SelectedText, If(form.ctrlBucket.Enabled, "open", "locked"),
                 If(form.radAmazon.Checked, "amazon", "folder"), If(form.rad2Way.Checked, "two-way", "one-way"), If(form.radFolder.Enabled OrElse form.rad1Way.Enabled, "open", "locked"),
-                If(My.MySettings.Default.AwsKeySecret = "secret", "saved", "not saved")))
+                If(My.MySettings.Default.AwsKeySecret = "secret", "saved", "not saved"),
+                form.ctrlAwsKey.Value, form.ctrlFolderLocal.SelectedFolder, form.ctrlFolderRemote.SelectedFolder))
         End Using
     End Sub
 

@@ -34,18 +34,19 @@ public class FileSyncTests
 	public void NewerSourceCopyReplacesTheTargetFileAndOlderDoesNot ()
 	{
 		string root = Path.Combine (Path.GetTempPath (), Guid.NewGuid ().ToString ("N"));
-		string target = Path.Combine (root, "target"), older = Path.Combine (root, "older"), newer = Path.Combine (root, "newer");
+		string target = Path.Combine (root, "target"), older = Path.Combine (root, "older"), newer = Path.Combine (root, "newer"), newest = Path.Combine (root, "newest");
 		DateTime now = DateTime.Now;
 		NewFile (target, "a.txt", now.AddHours (-1));
 		NewFile (target, "b.txt", now.AddHours (-1));
-		string copied = NewFile (newer, "a.txt", now);
+		NewFile (newer, "a.txt", now);
+		string copied = NewFile (newest, "a.txt", now.AddHours (1));
 		NewFile (older, "b.txt", now.AddHours (-2));
 		string list = Path.Combine (root, "sources.txt");
-		File.WriteAllLines (list, new[] { older, newer });
+		File.WriteAllLines (list, new[] { newest, older, newer });
 
 		string output = Run ("/PathList=" + list, "/TargetPath=" + target);
 
-		Assert.Equal (newer, File.ReadAllText (Path.Combine (target, "a.txt")));
+		Assert.Equal (newest, File.ReadAllText (Path.Combine (target, "a.txt")));
 		Assert.Equal (target, File.ReadAllText (Path.Combine (target, "b.txt")));
 		Assert.Contains ("複製 " + copied, output);
 	}
