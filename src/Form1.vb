@@ -1,13 +1,13 @@
 Namespace FileSync
 Public Class Form1
-    Private delegate Sub DNotify(ByVal msg As String)
-    Private delegate Sub DSync(ByVal source As CSourceAbstract, ByVal target As CSourceAbstract, ByVal sync As ESync)
+    Private Delegate Sub DNotify(ByVal msg As String)
+    Private Delegate Sub DSync(ByVal source As CSourceAbstract, ByVal target As CSourceAbstract, ByVal sync As ESync)
 
-    Public Const Height1 As Integer = 300
-    Public Const Height2 As Integer = 345
+    Public Const FolderHeight As Integer = 300
+    Public Const AmazonHeight As Integer = 345
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Height = Height1
+        Me.Height = FolderHeight
 
         ' A configured value wins over the saved one, so the controls, which the sync and the bucket
         ' list read, hold it from the start.
@@ -103,9 +103,9 @@ Public Class Form1
         ctrlAwsSecret.Visible = radAmazon.Checked
         ctrlBucket.Visible = radAmazon.Checked
         If (radAmazon.Checked) Then
-            Me.Height = Height2
+            Me.Height = AmazonHeight
         Else
-            Me.Height = Height1
+            Me.Height = FolderHeight
         End If
 
         ' Only the direct call from Form1_Load passes Nothing, and that call must not save.

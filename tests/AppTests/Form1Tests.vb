@@ -66,11 +66,11 @@ Public Class Form1Tests
         Using form As Form1 = Shown()
             form.radAmazon.Checked = True
             Assert.True(form.ctrlBucket.Visible AndAlso form.ctrlAwsKey.Visible AndAlso Not form.ctrlFolderRemote.Visible)
-            Assert.Equal(Form1.Height2, form.Height)
+            Assert.Equal(Form1.AmazonHeight, form.Height)
             Assert.InRange(form.ListBox1.Top, 0, form.ClientSize.Height - 1)
             form.radFolder.Checked = True
             Assert.True(form.ctrlFolderRemote.Visible AndAlso Not form.ctrlAwsSecret.Visible)
-            Assert.Equal(Form1.Height1, form.Height)
+            Assert.Equal(Form1.FolderHeight, form.Height)
             Assert.InRange(form.ListBox1.Top, 0, form.ClientSize.Height - 1)
         End Using
     End Sub
