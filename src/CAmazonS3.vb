@@ -20,7 +20,7 @@ Public Class CAmazonS3
     ' Every bucket created here goes to the US region; callers cannot choose another.
     input.BucketRegion = S3Region.US
 
-    Dim response As PutBucketResponse = client.PutBucket(input)
+    client.PutBucket(input)
   End Sub
 
   Public Shared Function Objects( _
