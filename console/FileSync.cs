@@ -46,17 +46,17 @@ namespace FileSync
 				string fname = Path.GetFileName (localfile);
 				Console.WriteLine ("檢查檔案 " + fname);
 				foreach (string path in pathArry) {
-					string path2 = Path.Combine (path, fname);
+					string remotefile = Path.Combine (path, fname);
 					// A missing source file reads as year 1601 and never wins; copy or access
 					// errors are swallowed so one bad path does not stop the scan.
 					try {
-						FileInfo fRemoteInfo = new FileInfo (path2);
+						FileInfo fRemoteInfo = new FileInfo (remotefile);
 						// A newer copy in any source overwrites the local file, and later sources
 						// are compared against the copied file's time, so the newest copy wins.
 						if (fRemoteInfo.LastWriteTime > fLocalInfo.LastWriteTime) {
-							File.Copy (path2, localfile, true);
+							File.Copy (remotefile, localfile, true);
 							fLocalInfo.Refresh ();
-							Console.WriteLine ( "複製 " + path2);
+							Console.WriteLine ( "複製 " + remotefile);
 						}
 					} 
 					catch {
